@@ -219,7 +219,8 @@ Public Class Form1
             '
             m_CP.Enabled = True
             m_BR.Enabled = True
-            m_Addr.Enabled = True
+            m_CP_SelectedIndexChanged(sender, e)
+            iAddr = m_Addr.SelectedIndex
             m_TO.Enabled = True
             m_Disable.Enabled = True
             m_Enable.Enabled = True
@@ -432,11 +433,21 @@ Public Class Form1
     End Sub
 
     Private Sub btnSetZeroCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetZeroCal.Click
-
+        ret = hart_SetZeroCal(hPort, iAddr, ichksum, iTimeout)
+        If ret Then
+            Show_CmdStatus("hart_SetZeroCal NG (ErrCode=" + ret.ToString + ")")
+        Else
+            Show_CmdStatus("hart_SetZeroCal OK")
+        End If
     End Sub
 
     Private Sub btnSetFullCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetFullCal.Click
-
+        ret = hart_SetFullCal(hPort, iAddr, ichksum, iTimeout)
+        If ret Then
+            Show_CmdStatus("hart_SetFullCal NG (ErrCode=" + ret.ToString + ")")
+        Else
+            Show_CmdStatus("hart_SetFullCal OK")
+        End If
     End Sub
 
     Private Sub btnClrAllChHLVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrAllChHLVal.Click

@@ -61,20 +61,11 @@ Public Class HTIO_SDK
         Return RangeCode(reading)
     End Function
 
-    ' On all-channel reads the lowest channel out of range decides the code.
-    Private Shared Function AllF(ByVal read As Func(Of Integer, Double), ByVal values As Single()) As Integer
+    ''' <summary>Fills every channel; the lowest channel out of range decides the code.</summary>
+    Private Shared Function AllChannels(ByVal fill As Func(Of Integer, Integer)) As Integer
         Dim code = 0
         For ch = 7 To 0 Step -1
-            Dim c = ToF(read(ch), values(ch))
-            If c <> 0 Then code = c
-        Next
-        Return code
-    End Function
-
-    Private Shared Function AllH(ByVal read As Func(Of Integer, Double), ByVal values As UInt16()) As Integer
-        Dim code = 0
-        For ch = 7 To 0 Step -1
-            Dim c = ToH(read(ch), values(ch))
+            Dim c = fill(ch)
             If c <> 0 Then code = c
         Next
         Return code
@@ -211,13 +202,13 @@ Public Class HTIO_SDK
     Public Shared Function hart_ReadAllChHLfVal(ByVal hPort As IntPtr, ByVal addr As Int16, ByVal sel As Byte, ByVal values As Single(), ByVal chksum As Int16, ByVal timeout As UInt16) As Integer
         Dim err As Integer, m = Reach(hPort, addr, chksum, timeout, err)
         If m Is Nothing Then Return err
-        Return AllF(Function(ch) m.Latch(sel, ch), values)
+        Return AllChannels(Function(ch) ToF(m.Latch(sel, ch), values(ch)))
     End Function
 
     Public Shared Function hart_ReadAllChHLhVal(ByVal hPort As IntPtr, ByVal addr As Int16, ByVal sel As Byte, ByVal values As UInt16(), ByVal chksum As Int16, ByVal timeout As UInt16) As Integer
         Dim err As Integer, m = Reach(hPort, addr, chksum, timeout, err)
         If m Is Nothing Then Return err
-        Return AllH(Function(ch) m.Latch(sel, ch), values)
+        Return AllChannels(Function(ch) ToH(m.Latch(sel, ch), values(ch)))
     End Function
 
     Public Shared Function hart_ReadChfVal(ByVal hPort As IntPtr, ByVal addr As Int16, ByVal ch As Byte, ByRef value As Single, ByVal chksum As Int16, ByVal timeout As UInt16) As Integer
@@ -235,12 +226,12 @@ Public Class HTIO_SDK
     Public Shared Function hart_ReadAllfVal(ByVal hPort As IntPtr, ByVal addr As Int16, ByVal values As Single(), ByVal chksum As Int16, ByVal timeout As UInt16) As Integer
         Dim err As Integer, m = Reach(hPort, addr, chksum, timeout, err)
         If m Is Nothing Then Return err
-        Return AllF(AddressOf m.Reading, values)
+        Return AllChannels(Function(ch) ToF(m.Reading(ch), values(ch)))
     End Function
 
     Public Shared Function hart_ReadAllhVal(ByVal hPort As IntPtr, ByVal addr As Int16, ByVal values As UInt16(), ByVal chksum As Int16, ByVal timeout As UInt16) As Integer
         Dim err As Integer, m = Reach(hPort, addr, chksum, timeout, err)
         If m Is Nothing Then Return err
-        Return AllH(AddressOf m.Reading, values)
+        Return AllChannels(Function(ch) ToH(m.Reading(ch), values(ch)))
     End Function
 End Class
