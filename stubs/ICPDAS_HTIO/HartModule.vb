@@ -66,8 +66,9 @@ Friend Class HartModule
         If WdtEnable <> 0 AndAlso (now - lastCall).TotalSeconds > WdtTime / 10 Then wdtHappened = True
         lastCall = now
         For ch = 0 To 7
-            hi(ch) = Math.Max(hi(ch), Reading(ch))
-            lo(ch) = Math.Min(lo(ch), Reading(ch))
+            Dim r = Reading(ch)
+            hi(ch) = Math.Max(hi(ch), r)
+            lo(ch) = Math.Min(lo(ch), r)
         Next
     End Sub
 
