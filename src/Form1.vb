@@ -176,7 +176,7 @@ Public Class Form1
         ' Open result checking (hPort = -1 is NG)
         '
         If hPort = CType(-1, IntPtr) Then
-            Show_CmdStatus("Open Com" & port & " NG (ErrCode:" & ret & ")")
+            Show_CmdStatus("Open Com" & port & " NG (ErrCode:" & hPort.ToString() & ")")
         Else
             Show_CmdStatus("Open Com" & port & " OK")
             '
@@ -189,6 +189,7 @@ Public Class Form1
             m_TO.Enabled = False
             m_Disable.Enabled = False
             m_Enable.Enabled = False
+            btnOpen.Enabled = False
 
             If port = BACKPLANE_PORT Then
                 ' On the backplane port the module is addressed by slot, offset by 256 so it
@@ -224,6 +225,7 @@ Public Class Form1
             m_TO.Enabled = True
             m_Disable.Enabled = True
             m_Enable.Enabled = True
+            btnOpen.Enabled = True
         End If
 
     End Sub
@@ -528,17 +530,17 @@ Public Class Form1
                 strMsg = "AI_HifVal: "
             Else
                 strMsg = "AI_LofVal: "
-                strMsg += values(0).ToString("f3") + "_" + _
-                          values(1).ToString("f3") + "_" + _
-                          values(2).ToString("f3") + "_" + _
-                          values(3).ToString("f3") + "_" + _
-                          values(4).ToString("f3") + "_" + _
-                          values(5).ToString("f3") + "_" + _
-                          values(6).ToString("f3") + "_" + _
-                          values(7).ToString("f3")
-
-                Show_CmdStatus(strMsg)
             End If
+            strMsg += values(0).ToString("f3") + "_" + _
+                      values(1).ToString("f3") + "_" + _
+                      values(2).ToString("f3") + "_" + _
+                      values(3).ToString("f3") + "_" + _
+                      values(4).ToString("f3") + "_" + _
+                      values(5).ToString("f3") + "_" + _
+                      values(6).ToString("f3") + "_" + _
+                      values(7).ToString("f3")
+
+            Show_CmdStatus(strMsg)
 
         End If
 
@@ -558,17 +560,17 @@ Public Class Form1
                 strMsg = "AI_HihVal: 0x"
             Else
                 strMsg = "AI_LohVal: 0x"
-                strMsg += values(0).ToString("X04") + "_" + _
-                          values(1).ToString("X04") + "_" + _
-                          values(2).ToString("X04") + "_" + _
-                          values(3).ToString("X04") + "_" + _
-                          values(4).ToString("X04") + "_" + _
-                          values(5).ToString("X04") + "_" + _
-                          values(6).ToString("X04") + "_" + _
-                          values(7).ToString("X04")
-
-                Show_CmdStatus(strMsg)
             End If
+            strMsg += values(0).ToString("X04") + "_" + _
+                      values(1).ToString("X04") + "_" + _
+                      values(2).ToString("X04") + "_" + _
+                      values(3).ToString("X04") + "_" + _
+                      values(4).ToString("X04") + "_" + _
+                      values(5).ToString("X04") + "_" + _
+                      values(6).ToString("X04") + "_" + _
+                      values(7).ToString("X04")
+
+            Show_CmdStatus(strMsg)
 
         End If
 
