@@ -45,7 +45,7 @@ Public Class Form1
         m_Show.Text = "Cmd_Status :  " & Res
     End Sub
 
-#Region " ∫cßΩΩX•ª¶ÁìÔ•X"
+#Region " Constructor and Main "
 
     Public Sub New()
         MyBase.New()
@@ -105,7 +105,7 @@ Public Class Form1
         ' Checksum starts off, and ichksum stays 0 until m_Enable is checked.
         m_Disable.Checked = True
         ' hPort starts at zero, the same value a successful close restores.
-        hPort = CType(0, IntPtr)
+        hPort = IntPtr.Zero
     End Sub
 
     Private Sub m_Enable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_Enable.CheckedChanged
