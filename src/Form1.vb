@@ -463,25 +463,25 @@ Public Class Form1
     End Sub
 
     Private Sub btnClrChHLVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrChHLVal.Click
-        Dim iLoSta As Byte = &H0
+        Dim iChannel As Byte = &H0
         Dim iChkHL As Byte = &H0
 
-        ' Clears channel 0, the fixed value of iLoSta, with iChkHL 0. The status text echoes the
+        ' Clears channel 0, the fixed value of iChannel, with iChkHL 0. The status text echoes the
         ' channel.
-        ret = hart_ClrChHLVal(hPort, iAddr, iChkHL, iLoSta, ichksum, iTimeout)
+        ret = hart_ClrChHLVal(hPort, iAddr, iChkHL, iChannel, ichksum, iTimeout)
         If ret Then
             Show_CmdStatus("hart_ClrChHLVal NG (ErrCode=" + ret.ToString() + ")")
         Else
-            Show_CmdStatus("hart_ClrChHLVal OK (CH=" + iLoSta.ToString + ")")
+            Show_CmdStatus("hart_ClrChHLVal OK (CH=" + iChannel.ToString + ")")
         End If
     End Sub
 
     Private Sub btnReadChHLfVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChHLfVal.Click
-        Dim iLoSta As Byte = &H0
+        Dim iChannel As Byte = &H0
         Dim iChk As Byte = &H0 : Dim Hivalue As Single
         Hivalue = 0
 
-        ret = hart_ReadChHLfVal(hPort, iAddr, iChk, iLoSta, Hivalue, ichksum, iTimeout)
+        ret = hart_ReadChHLfVal(hPort, iAddr, iChk, iChannel, Hivalue, ichksum, iTimeout)
         ' Return codes 19 and 20 are shown with the read value, just like 0. Any other nonzero
         ' code is reported as a failure and the value is not shown.
         If ret <> 0 And ret <> 19 And ret <> 20 Then
@@ -490,27 +490,27 @@ Public Class Form1
             ' One variable holds either limit. The label follows iChk after the call: nonzero is
             ' shown as the high value, zero as the low value.
             If iChk > 0 Then
-                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iLoSta.ToString + "_HiVal: " + Hivalue.ToString("f3") + ")")
+                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_HiVal: " + Hivalue.ToString("f3") + ")")
             Else
-                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iLoSta.ToString + "_LoVal: " + Hivalue.ToString("f3") + ")")
+                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_LoVal: " + Hivalue.ToString("f3") + ")")
             End If
         End If
 
     End Sub
 
     Private Sub btnReadChHLhVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChHLhVal.Click
-        Dim iLoSta As Byte = &H0
+        Dim iChannel As Byte = &H0
         Dim iChk As Byte = &H0 : Dim Hivalue As UInt16
         Hivalue = 0
 
-        ret = hart_ReadChHLhVal(hPort, iAddr, iChk, iLoSta, Hivalue, ichksum, iTimeout)
+        ret = hart_ReadChHLhVal(hPort, iAddr, iChk, iChannel, Hivalue, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadChHLhVal NG (ErrCode=" + ret.ToString() + ")")
         Else
             If iChk > 0 Then
-                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iLoSta.ToString + "_HiVal: 0x" + Hivalue.ToString("X04") + ")")
+                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_HiVal: 0x" + Hivalue.ToString("X04") + ")")
             Else
-                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iLoSta.ToString + "_LoVal: 0x" + Hivalue.ToString("X04") + ")")
+                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_LoVal: 0x" + Hivalue.ToString("X04") + ")")
             End If
         End If
 
@@ -577,27 +577,27 @@ Public Class Form1
     End Sub
 
     Private Sub btnReadChfVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChfVal.Click
-        Dim iLoSta As Byte = &H0
+        Dim iChannel As Byte = &H0
         Dim value As Single = 0.0
 
-        ret = hart_ReadChfVal(hPort, iAddr, iLoSta, value, ichksum, iTimeout)
+        ret = hart_ReadChfVal(hPort, iAddr, iChannel, value, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadChfVal NG (ErrCode=" + ret.ToString() + ")")
         Else
-            Show_CmdStatus("hart_ReadChfVal OK (CH" + iLoSta.ToString + "_LoVal: " + value.ToString("f3") + ")")
+            Show_CmdStatus("hart_ReadChfVal OK (CH" + iChannel.ToString + "_LoVal: " + value.ToString("f3") + ")")
         End If
 
     End Sub
 
     Private Sub btnReadChhVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChhVal.Click
-        Dim iLoSta As Byte = &H0
+        Dim iChannel As Byte = &H0
         Dim value As UInt16 = 0
 
-        ret = hart_ReadChhVal(hPort, iAddr, iLoSta, value, ichksum, iTimeout)
+        ret = hart_ReadChhVal(hPort, iAddr, iChannel, value, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadChhVal NG (ErrCode=" + ret.ToString() + ")")
         Else
-            Show_CmdStatus("hart_ReadChhVal OK (CH" + iLoSta.ToString + "_LoVal: " + value.ToString("X04") + ")")
+            Show_CmdStatus("hart_ReadChhVal OK (CH" + iChannel.ToString + "_LoVal: " + value.ToString("X04") + ")")
         End If
 
     End Sub
