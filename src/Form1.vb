@@ -453,8 +453,8 @@ Public Class Form1
     End Sub
 
     Private Sub btnClrAllChHLVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrAllChHLVal.Click
-        Dim iChk As Byte = &H0
-        ret = hart_ClrAllChHLVal(hPort, iAddr, iChk, ichksum, iTimeout)
+        Dim iHiLo As Byte = LOSTATE
+        ret = hart_ClrAllChHLVal(hPort, iAddr, iHiLo, ichksum, iTimeout)
         If ret Then
             Show_CmdStatus("hart_ClrAllChHLVal NG (ErrCode=" + ret.ToString() + ")")
         Else
@@ -464,11 +464,11 @@ Public Class Form1
 
     Private Sub btnClrChHLVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrChHLVal.Click
         Dim iChannel As Byte = &H0
-        Dim iChkHL As Byte = &H0
+        Dim iHiLo As Byte = LOSTATE
 
-        ' Clears channel 0, the fixed value of iChannel, with iChkHL 0. The status text echoes the
-        ' channel.
-        ret = hart_ClrChHLVal(hPort, iAddr, iChkHL, iChannel, ichksum, iTimeout)
+        ' Clears channel 0, the fixed value of iChannel, with iHiLo at LOSTATE. The status text
+        ' echoes the channel.
+        ret = hart_ClrChHLVal(hPort, iAddr, iHiLo, iChannel, ichksum, iTimeout)
         If ret Then
             Show_CmdStatus("hart_ClrChHLVal NG (ErrCode=" + ret.ToString() + ")")
         Else
@@ -478,21 +478,21 @@ Public Class Form1
 
     Private Sub btnReadChHLfVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChHLfVal.Click
         Dim iChannel As Byte = &H0
-        Dim iChk As Byte = &H0 : Dim Hivalue As Single
-        Hivalue = 0
+        Dim iHiLo As Byte = LOSTATE : Dim value As Single
+        value = 0
 
-        ret = hart_ReadChHLfVal(hPort, iAddr, iChk, iChannel, Hivalue, ichksum, iTimeout)
+        ret = hart_ReadChHLfVal(hPort, iAddr, iHiLo, iChannel, value, ichksum, iTimeout)
         ' Return codes 19 and 20 are shown with the read value, just like 0. Any other nonzero
         ' code is reported as a failure and the value is not shown.
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadChHLfVal NG (ErrCode=" + ret.ToString() + ")")
         Else
-            ' One variable holds either limit. The label follows iChk after the call: nonzero is
+            ' One variable holds either limit. The label follows iHiLo after the call: nonzero is
             ' shown as the high value, zero as the low value.
-            If iChk > 0 Then
-                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_HiVal: " + Hivalue.ToString("f3") + ")")
+            If iHiLo > 0 Then
+                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_HiVal: " + value.ToString("f3") + ")")
             Else
-                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_LoVal: " + Hivalue.ToString("f3") + ")")
+                Show_CmdStatus("hart_ReadChHLfVal OK (CH" + iChannel.ToString + "_LoVal: " + value.ToString("f3") + ")")
             End If
         End If
 
@@ -500,17 +500,17 @@ Public Class Form1
 
     Private Sub btnReadChHLhVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadChHLhVal.Click
         Dim iChannel As Byte = &H0
-        Dim iChk As Byte = &H0 : Dim Hivalue As UInt16
-        Hivalue = 0
+        Dim iHiLo As Byte = LOSTATE : Dim value As UInt16
+        value = 0
 
-        ret = hart_ReadChHLhVal(hPort, iAddr, iChk, iChannel, Hivalue, ichksum, iTimeout)
+        ret = hart_ReadChHLhVal(hPort, iAddr, iHiLo, iChannel, value, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadChHLhVal NG (ErrCode=" + ret.ToString() + ")")
         Else
-            If iChk > 0 Then
-                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_HiVal: 0x" + Hivalue.ToString("X04") + ")")
+            If iHiLo > 0 Then
+                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_HiVal: 0x" + value.ToString("X04") + ")")
             Else
-                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_LoVal: 0x" + Hivalue.ToString("X04") + ")")
+                Show_CmdStatus("hart_ReadChHLhVal OK (CH" + iChannel.ToString + "_LoVal: 0x" + value.ToString("X04") + ")")
             End If
         End If
 
@@ -519,14 +519,14 @@ Public Class Form1
     Private Sub btnReadAllChHLfVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadAllChHLfVal.Click
         ' Eight entries, indexes 0 to MAX_CHANNEL - 1, matching the eight values printed.
         Dim values(MAX_CHANNEL - 1) As Single
-        Dim iChk As Byte = &H0
+        Dim iHiLo As Byte = LOSTATE
 
-        ret = hart_ReadAllChHLfVal(hPort, iAddr, iChk, values, ichksum, iTimeout)
+        ret = hart_ReadAllChHLfVal(hPort, iAddr, iHiLo, values, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadAllChHLfVal NG (ErrCode=" + ret.ToString() + ")")
         Else
             Dim strMsg As String
-            If iChk > 0 Then
+            If iHiLo > 0 Then
                 strMsg = "AI_HifVal: "
             Else
                 strMsg = "AI_LofVal: "
@@ -548,15 +548,15 @@ Public Class Form1
 
     Private Sub btnReadAllChHLhVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadAllChHLhVal.Click
         Dim values(MAX_CHANNEL - 1) As UInt16
-        Dim iChk As Byte = &H0
+        Dim iHiLo As Byte = LOSTATE
 
-        ret = hart_ReadAllChHLhVal(hPort, iAddr, iChk, values, ichksum, iTimeout)
+        ret = hart_ReadAllChHLhVal(hPort, iAddr, iHiLo, values, ichksum, iTimeout)
         If ret <> 0 And ret <> 19 And ret <> 20 Then
             Show_CmdStatus("hart_ReadAllChHLhVal NG (ErrCode=" + ret.ToString() + ")")
         Else
             Dim strMsg As String
 
-            If iChk > 0 Then
+            If iHiLo > 0 Then
                 strMsg = "AI_HihVal: 0x"
             Else
                 strMsg = "AI_LohVal: 0x"
